@@ -127,6 +127,7 @@ Public Class frmLayoytW
         '   キー操作有効化
         '********************************************
         Me.KeyPreview = True            'キー操作を有効にする
+        txtFileLogo.AllowDrop = True    'ロゴファイルのドロップを有効にする
         ' The history panel is moved over the margin preview at the top left so it fits the
         ' smaller form. It starts hidden.
         panHis.Left = 7

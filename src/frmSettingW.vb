@@ -103,8 +103,8 @@ Public Class frmSettingW
         If strFile.Length = 0 Then
             strFile = pOpenFileDialog("C:\", "jpg", "")
         Else
-            strPathName = pGetFilePathName2PathNameNet(strFile)
-            strInitDir = pGetFilePathName2FileNameNet(strFile)
+            strInitDir = pGetFilePathName2PathNameNet(strFile)
+            strPathName = pGetFilePathName2FileNameNet(strFile)
             strFile = pOpenFileDialog(strInitDir, "jpg", strPathName)
         End If
         If strFile.Length = 0 Then
@@ -195,6 +195,7 @@ Public Class frmSettingW
                 ' piSt is replaced only after the file save succeeds, so the in-memory settings
                 ' never get ahead of the file.
                 piSt = pioSt
+                pGetSaveSettingFileLogo(eGetSave.eSave, pioSt.strFileLogo)
                 ' Close raises FormClosing, which saves the window settings. The lines after this
                 ' still run.
                 Me.Close()
