@@ -582,15 +582,16 @@ Module basBenryW
                 swrite.WriteLine("UNDER:" & rPs.sgnUnder.ToString)
                 swrite.WriteLine("LEFT:" & rPs.sgnLeft.ToString)
                 swrite.WriteLine("RIGHT:" & rPs.sgnRight.ToString)
-                ' Every header and footer string and strPageFormat must be non-Nothing, because
-                ' Trim is called on each.
+                ' Every header and footer string must be non-Nothing, because Trim is called on
+                ' each. The page format is written as is: its items (" ? ", " ? / ? ") begin and
+                ' end with a space, and the dialog's list only takes them back whole.
                 swrite.WriteLine("TOP_LEFT:" & rPs.strTopL.Trim)
                 swrite.WriteLine("TOP_CENTER:" & rPs.strTopC.Trim)
                 swrite.WriteLine("TOP_RIGHT:" & rPs.strTopR.Trim)
                 swrite.WriteLine("LOW_LEFT:" & rPs.strLowL.Trim)
                 swrite.WriteLine("LOW_CENTER:" & rPs.strLowC.Trim)
                 swrite.WriteLine("LOW_RIGHT:" & rPs.strLowR.Trim)
-                swrite.WriteLine("PAGE_FORMAT:" & rPs.strPageFormat.Trim)
+                swrite.WriteLine("PAGE_FORMAT:" & rPs.strPageFormat)
                 swrite.WriteLine("LOGO_PAR:" & rPs.intLogoPar.ToString)
                 swrite.Close()
                 '

@@ -34,6 +34,8 @@ Public Class frmLayoytW
         ''' This marks entries filled in this run; untouched entries are skipped when drawing.
         ''' </summary>
         Dim bolSetData As Boolean
+        ''' <summary>テキストボックス名</summary>
+        Dim strShapeName As String
     End Structure
     '**********************************************
     '   変数定義
@@ -1229,6 +1231,7 @@ EndSubReadHis:
                     minf(intIndex).sgnY = sgnPresetY
                     minf(intIndex).bolSetData = True
                     minf(intIndex).intPatternNo = intNo
+                    minf(intIndex).strShapeName = strShapeName
                 Else                                                    '項目が同一の時
                     ' A second file-name or page-number slot overwrites the same fixed entry, so
                     ' only the slot processed last is drawn. With a page number in both header and
@@ -1240,6 +1243,7 @@ EndSubReadHis:
                     minf(intSame).sgnY = sgnPresetY
                     minf(intSame).bolSetData = True
                     minf(intSame).intPatternNo = intNo
+                    minf(intSame).strShapeName = strShapeName
                 End If
             Next
             '*********************************************
@@ -1263,6 +1267,7 @@ EndSubReadHis:
                 sgnPresetX = minf(intNo).sgnX
                 sgnPresetY = minf(intNo).sgnY
                 intPatternNo = minf(intNo).intPatternNo
+                strShapeName = minf(intNo).strShapeName
                 '*********************************************
                 '   文字反映処理
                 '*********************************************

@@ -20,6 +20,8 @@ Friend Class Session
     Friend ReadOnly Messages As New List(Of String)
     ''' <summary>The buttons to answer the coming message boxes with ("Yes", "No"); else the first.</summary>
     Friend ReadOnly Answers As New Queue(Of String)
+    ''' <summary>The file dialogs shown (each cancelled): their starting folder and file name.</summary>
+    Friend ReadOnly FileDialogs As New List(Of String())
 
     Shared Sub New()
         Directory.CreateDirectory("C:")
@@ -63,8 +65,17 @@ Friend Class Session
         File.WriteAllLines(pAdd_PathFile(strFolder, strName), lines, Text.Encoding.GetEncoding("Shift-JIS"))
     End Sub
 
-    Friend Shared Function ReadSettings(ByVal strFolder As String, ByVal strName As String) As String
-        Return File.ReadAllText(pAdd_PathFile(strFolder, strName), Text.Encoding.GetEncoding("Shift-JIS"))
+    Friend Shared Function ReadSettings(ByVal strFolder As String, ByVal strName As String) As String()
+        Return File.ReadAllLines(pAdd_PathFile(strFolder, strName), Text.Encoding.GetEncoding("Shift-JIS"))
+    End Function
+
+    ''' <summary>A JPEG of that many pixels at 96 dpi (so 3/4 as many points) in the document folder.</summary>
+    Friend Shared Function MakeJpg(ByVal name As String, ByVal width As Integer, ByVal height As Integer) As String
+        Dim strFile As String = Path.Combine(DocFolder, name)
+        Using bmp As New Drawing.Bitmap(width, height)
+            bmp.Save(strFile, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Return strFile
     End Function
 
     ''' <summary>Clicks the menu item with that label; drive works the dialog it opens.</summary>
@@ -78,6 +89,7 @@ Friend Class Session
     ''' shows is driven once it has loaded, then closed if drive left it open.</summary>
     Friend Sub Run(ByVal act As Action, Optional ByVal drive As Action(Of Form) = Nothing)
         Dim driven As Boolean = drive Is Nothing
+        Dim failure As Exception = Nothing
         Dim answered As New HashSet(Of Form)
         Dim tmr As New Timer() With {.Interval = 30}
         AddHandler tmr.Tick,
@@ -88,13 +100,21 @@ Friend Class Session
                         Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                         Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
                         f.Controls.OfType(Of Button)().First(Function(b) answer Is Nothing OrElse b.Text = answer).PerformClick()
-                    ElseIf Not driven AndAlso f.Modal AndAlso f.Visible Then
+                    ElseIf f.GetType().Name = "DialogForm" Then
+                        If Not answered.Add(f) Then Continue For
+                        Dim dlgFile As FileDialog = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                        FileDialogs.Add({dlgFile.InitialDirectory, dlgFile.FileName})
+                        f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Cancel").PerformClick()
+                    ElseIf Not driven AndAlso f.Modal AndAlso f.Visible AndAlso HasLoaded(f) Then
                         driven = True
                         Dim dlg As Form = f
-                        ' Posted, so it runs after the dialog's own Shown has loaded its settings.
                         dlg.BeginInvoke(New MethodInvoker(
                             Sub()
-                                drive(dlg)
+                                Try
+                                    drive(dlg)
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
                                 If Not dlg.IsDisposed AndAlso dlg.Visible Then dlg.Close()
                             End Sub))
                     End If
@@ -107,8 +127,17 @@ Friend Class Session
             tmr.Stop()
             tmr.Dispose()
         End Try
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
         Assert.True(driven, "no dialog was shown")
     End Sub
+
+    ''' <summary>The dialog's Shown has run to its end (it loads the settings, calling DoEvents on
+    ''' the way, and marks itself in mbolShown).</summary>
+    Private Shared Function HasLoaded(ByVal f As Form) As Boolean
+        Dim fldShown As FieldInfo = f.GetType().GetField("mbolShown", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If fldShown Is Nothing OrElse Not CBool(fldShown.GetValue(f)) Then Return False
+        Return Not New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name.EndsWith("_Shown"))
+    End Function
 
     ''' <summary>The folders Explorer was asked to open, waiting a little for the script.</summary>
     Friend Shared Function ExplorerOpened() As String()

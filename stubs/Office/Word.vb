@@ -656,12 +656,12 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
 
         ''' <summary>Puts the picture in the text, sized from the picture file (pixels at its
-        ''' resolution, in points).</summary>
+        ''' resolution, 96 dpi where it states none, in points).</summary>
         Public Function AddPicture(ByVal FileName As String, Optional ByVal LinkToFile As Boolean = False, Optional ByVal SaveWithDocument As Boolean = True) As InlineShape
             Dim width, height As Single
             Using fs As FileStream = File.OpenRead(FileName), img As System.Drawing.Image = System.Drawing.Image.FromStream(fs)
-                width = img.Width * 72.0F / img.HorizontalResolution
-                height = img.Height * 72.0F / img.VerticalResolution
+                width = img.Width * 72.0F / If(img.HorizontalResolution > 0, img.HorizontalResolution, 96.0F)
+                height = img.Height * 72.0F / If(img.VerticalResolution > 0, img.VerticalResolution, 96.0F)
             End Using
             Dim ils As New InlineShape(mStory, FileName, width, height)
             mList.Add(ils)
