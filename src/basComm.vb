@@ -132,9 +132,10 @@ Module basComm
     Public Function pOpenExplorer(ByVal strFolder As String) As eRetCode
         '/*機能  : エクスプローラーでフォルダを開く
         '/*返り値: エラーコード
+        '/*機能説明: 空白や "\" を含むフォルダも一つの引数になるよう、"" で囲む
         pOpenExplorer = eRetCode.failed
         Try
-            Process.Start("explorer.exe", strFolder)
+            Process.Start("explorer.exe", """" & strFolder & """")
             pOpenExplorer = eRetCode.ok
         Catch ex As Exception
         End Try

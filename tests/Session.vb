@@ -27,7 +27,7 @@ Friend Class Session
         Directory.CreateDirectory("C:")
         Dim bin As String = Path.Combine(Scratch, "bin")
         Directory.CreateDirectory(bin)
-        File.WriteAllText(Path.Combine(bin, "explorer.exe"), "#!/bin/sh" & vbLf & "echo ""$*"" >> '" & ExplorerLog & "'" & vbLf)
+        File.WriteAllText(Path.Combine(bin, "explorer.exe"), "#!/bin/sh" & vbLf & "printf '%s\n' ""$*"" >> '" & ExplorerLog & "'" & vbLf)
         Process.Start("chmod", "+x " & Path.Combine(bin, "explorer.exe")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", bin & ":" & Environment.GetEnvironmentVariable("PATH"))
     End Sub
@@ -151,6 +151,12 @@ Friend Class Session
     ''' <summary>Raises a control's event as Windows does, through its protected On... method.</summary>
     Friend Shared Sub Raise(ByVal ctl As Control, ByVal strEvent As String, ByVal e As EventArgs)
         GetType(Control).GetMethod("On" & strEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    ''' <summary>Presses a key in a dialog as Windows does: the form sees it first only with
+    ''' KeyPreview on.</summary>
+    Friend Shared Sub Press(ByVal f As Form, ByVal key As Keys)
+        If f.KeyPreview Then Raise(f, "KeyDown", New KeyEventArgs(key))
     End Sub
 
     ''' <summary>Drops files on a control as Windows does: nothing reaches a control that does not
