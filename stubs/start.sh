@@ -9,7 +9,7 @@ doc=()
 [ $# -gt 0 ] && doc=("$(realpath "$1")")
 host="$root/stubs/WordHost/bin/Debug/net48/WordHost.exe"
 if [ ! -f "$host" ] || [ -n "$(find "$root/src" "$root/stubs" -newer "$host" \( -name '*.vb' -o -name '*.resx' -o -name '*.vbproj' \) -print -quit)" ]; then
-  dotnet build "$root/stubs/WordHost/WordHost.vbproj" -nologo -v q >&2
+  dotnet build "$root/stubs/WordHost/WordHost.vbproj" -nologo -v q -clp:NoSummary >&2
 fi
 mkdir -p "$root/run/C:"
 cd "$root/run"

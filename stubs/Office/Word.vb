@@ -47,6 +47,27 @@ Namespace Microsoft.Office.Interop.Word
         wdPasteDefault = 0
     End Enum
 
+    ''' <summary>A collection that a For Each walks as a copy, so a Delete inside it is safe.</summary>
+    Public MustInherit Class SnapshotCollection(Of T)
+        Implements IEnumerable(Of T)
+
+        Protected MustOverride Function Items() As IEnumerable(Of T)
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return Items().Count()
+            End Get
+        End Property
+
+        Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+            Return Items().ToList().GetEnumerator()
+        End Function
+
+        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return GetEnumerator()
+        End Function
+    End Class
+
     ''' <summary>The running Word: its documents, the active one and its selection.</summary>
     Public Class Application
         Public ReadOnly Documents As Documents
@@ -90,7 +111,7 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class Documents
-        Implements IEnumerable(Of Document)
+        Inherits SnapshotCollection(Of Document)
         Private ReadOnly mApp As Application
         Private ReadOnly mList As New List(Of Document)
         Private mUnsaved As Integer = 0
@@ -123,18 +144,8 @@ Namespace Microsoft.Office.Interop.Word
             If Active Is doc Then Active = mList.LastOrDefault()
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mList.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of Document) Implements IEnumerable(Of Document).GetEnumerator
-            Return mList.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of Document)
+            Return mList
         End Function
     End Class
 
@@ -308,7 +319,7 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class Sections
-        Implements IEnumerable(Of Section)
+        Inherits SnapshotCollection(Of Section)
         Private ReadOnly mList As New List(Of Section)
 
         Friend Sub New(ByVal doc As Document)
@@ -322,18 +333,8 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mList.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of Section) Implements IEnumerable(Of Section).GetEnumerator
-            Return mList.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of Section)
+            Return mList
         End Function
     End Class
 
@@ -349,7 +350,7 @@ Namespace Microsoft.Office.Interop.Word
 
     ''' <summary>Three of each: 1 primary, 2 first page, 3 even pages.</summary>
     Public Class HeadersFooters
-        Implements IEnumerable(Of HeaderFooter)
+        Inherits SnapshotCollection(Of HeaderFooter)
         Private ReadOnly mList As New List(Of HeaderFooter)
 
         Friend Sub New(ByVal doc As Document, ByVal isHeader As Boolean)
@@ -364,12 +365,8 @@ Namespace Microsoft.Office.Interop.Word
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator(Of HeaderFooter) Implements IEnumerable(Of HeaderFooter).GetEnumerator
-            Return mList.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of HeaderFooter)
+            Return mList
         End Function
     End Class
 
@@ -507,7 +504,7 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class PageNumbers
-        Implements IEnumerable(Of PageNumber)
+        Inherits SnapshotCollection(Of PageNumber)
         Private ReadOnly mList As New List(Of PageNumber)
 
         Public Function Add(Optional ByVal PageNumberAlignment As Integer = 1, Optional ByVal FirstPage As Boolean = True) As PageNumber
@@ -516,18 +513,8 @@ Namespace Microsoft.Office.Interop.Word
             Return pn
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mList.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of PageNumber) Implements IEnumerable(Of PageNumber).GetEnumerator
-            Return mList.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of PageNumber)
+            Return mList
         End Function
     End Class
 
@@ -544,7 +531,7 @@ Namespace Microsoft.Office.Interop.Word
     ''' <summary>As in Word, a header's or footer's Shapes holds every shape of all the document's
     ''' headers and footers. A For Each walks a copy, so Delete inside it is safe.</summary>
     Public Class Shapes
-        Implements IEnumerable(Of Shape)
+        Inherits SnapshotCollection(Of Shape)
         Private ReadOnly mDoc As Document
         Private ReadOnly mOwner As HeaderFooter
 
@@ -563,18 +550,8 @@ Namespace Microsoft.Office.Interop.Word
             Return shp
         End Function
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mDoc.HeaderFooterShapes.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of Shape) Implements IEnumerable(Of Shape).GetEnumerator
-            Return mDoc.HeaderFooterShapes.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of Shape)
+            Return mDoc.HeaderFooterShapes
         End Function
     End Class
 
@@ -647,7 +624,7 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class InlineShapes
-        Implements IEnumerable(Of InlineShape)
+        Inherits SnapshotCollection(Of InlineShape)
         Private ReadOnly mStory As Story
         Private ReadOnly mList As New List(Of InlineShape)
 
@@ -676,18 +653,8 @@ Namespace Microsoft.Office.Interop.Word
             mList.Remove(ils)
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mList.Count
-            End Get
-        End Property
-
-        Public Function GetEnumerator() As IEnumerator(Of InlineShape) Implements IEnumerable(Of InlineShape).GetEnumerator
-            Return mList.ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
+        Protected Overrides Function Items() As IEnumerable(Of InlineShape)
+            Return mList
         End Function
     End Class
 
