@@ -7,7 +7,7 @@ Public Class RuleTests
     <Fact>
     Public Sub SettingsAreClampedOnReadingAndSplitAtTheFirstColon()
         Dim s As Session = New Session().Load()
-        Dim ist As pinfSetting
+        Dim ist As pinfSetting = Nothing
         Session.WriteSettings(pGetSettingFolderBENRY(), "aldafenBenry_Setting.ini", "# File Make Date:2020/01/01", "COL_WIDTH:2.5", "ROW_HEIGHT:1", "FONT_SIZE:5", "FONT_NAME:A:B", "font_bold:x")
         Assert.Equal(eRetCode.ok, pGetSaveSetting(eGetSave.eGet, ist))
         Assert.Equal({3.5F, 2.0F, 8.0F}, {ist.sgnColW, ist.sgnRowH, ist.sgnFontSize})
@@ -25,11 +25,11 @@ Public Class RuleTests
     <Fact>
     Public Sub MissingFilesGiveTheDefaultsAndFailed()
         Dim s As Session = New Session().Load()
-        Dim ist As pinfSetting
+        Dim ist As pinfSetting = Nothing
         Assert.Equal(eRetCode.failed, pGetSaveSetting(eGetSave.eGet, ist))
         Assert.Equal({"", pGetUserName(), "", "ＭＳ Ｐゴシック"}, {ist.strCompanyName, ist.strUserName, ist.strFooter, ist.strFontName})
         Assert.Equal({3.5F, 3.0F, 10.0F}, {ist.sgnColW, ist.sgnRowH, ist.sgnFontSize})
-        Dim ips As pinfSettingLayout
+        Dim ips As pinfSettingLayout = Nothing
         Assert.Equal(eRetCode.failed, pGetSaveSettingLayout(eGetSave.eGet, ips))
         Assert.Equal({2.0F, 1.5F, 0.5F, 0.5F}, {ips.sgnTop, ips.sgnUnder, ips.sgnLeft, ips.sgnRight})
         Dim strLogo As String = "x"
@@ -40,7 +40,7 @@ Public Class RuleTests
     <Fact>
     Public Sub MarginsAndLogoScaleOutOfRangeAreReplacedOnReading()
         Dim s As Session = New Session().Load()
-        Dim ips As pinfSettingLayout
+        Dim ips As pinfSettingLayout = Nothing
         Session.WriteSettings(pGetSettingFolder(), LayoutFile, "TOP:0", "UNDER:-1", "LEFT:0", "RIGHT:-2", "LOGO_PAR:0", "PAGE_FORMAT:")
         ips.strPageFormat = "keep"
         Assert.Equal(eRetCode.ok, pGetSaveSettingLayout(eGetSave.eGet, ips))
@@ -55,7 +55,7 @@ Public Class RuleTests
     <Fact>
     Public Sub SettingsRoundTripInShiftJis()
         Dim s As Session = New Session().Load()
-        Dim ist As pinfSetting
+        Dim ist As pinfSetting = Nothing
         pGetSaveSetting(eGetSave.eGet, ist)
         ist.strCompanyName = " ガルラ商事①㈱ "
         ist.strFooter = "署名"
@@ -64,7 +64,7 @@ Public Class RuleTests
         Dim bytes As Byte() = File.ReadAllBytes(pAdd_PathFile(pGetSettingFolderBENRY(), "aldafenBenry_Setting.ini"))
         Assert.Contains("COMPANY_NAME:ガルラ商事①㈱", Text.Encoding.GetEncoding("Shift-JIS").GetString(bytes))
         Assert.DoesNotContain("COMPANY_NAME:ガルラ商事①㈱", Text.Encoding.UTF8.GetString(bytes))
-        Dim istBack As pinfSetting
+        Dim istBack As pinfSetting = Nothing
         Assert.Equal(eRetCode.ok, pGetSaveSetting(eGetSave.eGet, istBack))
         Assert.Equal({"ガルラ商事①㈱", "署名", "太字"}, {istBack.strCompanyName, istBack.strFooter, istBack.strFontBold})
     End Sub

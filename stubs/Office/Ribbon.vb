@@ -68,7 +68,6 @@ Namespace Microsoft.Office.Tools.Ribbon
         Public Property Label As String = ""
         Public Property Tag As Object
         Public Property Enabled As Boolean = True
-        Public Property Visible As Boolean = True
 
         Public Sub SuspendLayout()
         End Sub

@@ -179,12 +179,6 @@ Namespace Microsoft.Office.Interop.Word
             ActiveWindow = New Window(Me)
         End Sub
 
-        Public ReadOnly Property Content As Range
-            Get
-                Return Body.WholeRange()
-            End Get
-        End Property
-
         Public ReadOnly Property InlineShapes As InlineShapes
             Get
                 Return Body.InlineShapes
