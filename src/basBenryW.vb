@@ -140,13 +140,14 @@ Module basBenryW
             '----- default
             rist.strCompanyName = ""
             ' Defaults are set before the file check, so a missing file still yields usable
-            ' values, but the return stays failed. strFontBold gets no default.
+            ' values, but the return stays failed.
             rist.strUserName = basComm.pGetUserName().Trim
             rist.strFooter = ""
             rist.sgnColW = 3.5
             rist.sgnRowH = 3
             rist.sgnFontSize = 10
             rist.strFontName = "ＭＳ Ｐゴシック"
+            rist.strFontBold = ""
             rist.strFileTemplate = ""
             '-----
             If (System.IO.File.Exists(strFileSN) = True) Then
@@ -264,6 +265,7 @@ Module basBenryW
                 strErr &= vbCrLf & "のエラーがありました."
                 MessageBox.Show(strErr, "確認", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
             Finally
+                swrite.Close()                  '失敗しても閉じる
             End Try
         End If
         '
@@ -361,6 +363,7 @@ Module basBenryW
                 strErr &= vbCrLf & "のエラーがありました."
                 MessageBox.Show(strErr, "確認", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
             Finally
+                swrite.Close()                  '失敗しても閉じる
             End Try
         End If
         '
@@ -454,6 +457,7 @@ Module basBenryW
                 strErr &= vbCrLf & "のエラーがありました."
                 MessageBox.Show(strErr, "確認", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
             Finally
+                swrite.Close()                  '失敗しても閉じる
             End Try
         End If
         '
@@ -602,6 +606,7 @@ Module basBenryW
                 strErr &= vbCrLf & "のエラーがありました."
                 MessageBox.Show(strErr, "確認", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
             Finally
+                swrite.Close()                  '失敗しても閉じる
             End Try
         End If
 

@@ -625,8 +625,8 @@ EndSub:
     '   備考 : 
     '**********************************************************************
     Private Sub txtFileTemplate_DragEnter(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragEnter
-        ' Every drag is accepted as Copy; the type checks happen on drop.
-        e.Effect = DragDropEffects.Copy
+        ' Only dropped files are accepted, as Copy; the type checks happen on drop.
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy Else e.Effect = DragDropEffects.None
     End Sub
     '**********************************************************************
     '   機能 : テキストボックス[KeyPress]
@@ -1047,11 +1047,12 @@ EndSubReadHis:
         Dim strErrorMsg As String = ""                      'エラーメッセージ
         Dim objWord As Word.Application = Globals.ThisAddIn.Application         'Word本体
         ' This works on whichever document is active at the moment of the click.
-        Dim docActive As Word.Document = Globals.ThisAddIn.Application.ActiveDocument          '対象のドキュメント
+        Dim docActive As Word.Document = Nothing          '対象のドキュメント
         '*********************************************
         '   余白設定
         '*********************************************
         Try
+            docActive = Globals.ThisAddIn.Application.ActiveDocument        '文書がないときは Catch へ
             With docActive.PageSetup
                 '余白を設定します.
                 .TopMargin = infInp.sgnTop * 28.8F + 18              '上部余白
@@ -1084,20 +1085,20 @@ EndSubReadHis:
         Dim strMsg As String = ""                   'メッセージ
         Dim objWord As Word.Application = Globals.ThisAddIn.Application         'Word本体
         Dim docActive As Word.Document = Nothing            '作業用
-        Dim docProgram As Word.Document = Globals.ThisAddIn.Application.ActiveDocument          '対象のドキュメント
+        Dim docProgram As Word.Document = Nothing          '対象のドキュメント
         Dim shpObject As Word.Shape = Nothing               'テキストボックス
         Dim shpWork As Word.Shape = Nothing                 'テキストボックス作業用
         Dim rngObjectMemo As Word.Range = Nothing           '操作用
         Dim secSection As Word.Section = Nothing         'セクション
         Dim hfhHeaderFooter As Word.HeaderFooter = Nothing
-        ' Page metrics are read once here. cmdApplyAll calls WordSetMarginDocument first, so these
-        ' values already hold the new margins and distances.
-        Dim sgnPageHeight As Single = docProgram.PageSetup.PageHeight           '用紙縦幅
-        Dim sgnPageWidth As Single = docProgram.PageSetup.PageWidth             '用紙横幅
-        Dim sgnHeaderDistance As Single = docProgram.PageSetup.HeaderDistance
-        Dim sgnFooterDistance As Single = docProgram.PageSetup.FooterDistance
-        Dim sgnLeftMargin As Single = docProgram.PageSetup.LeftMargin
-        Dim sgnRightMargin As Single = docProgram.PageSetup.RightMargin
+        ' Page metrics are read once, at the start of the Try below. cmdApplyAll calls
+        ' WordSetMarginDocument first, so these values already hold the new margins and distances.
+        Dim sgnPageHeight As Single = 0           '用紙縦幅
+        Dim sgnPageWidth As Single = 0             '用紙横幅
+        Dim sgnHeaderDistance As Single = 0
+        Dim sgnFooterDistance As Single = 0
+        Dim sgnLeftMargin As Single = 0
+        Dim sgnRightMargin As Single = 0
         '*********************************************
         '   コントロール用組変数
         '*********************************************
@@ -1123,7 +1124,8 @@ EndSubReadHis:
         Dim inlineImg As Word.InlineShape = Nothing         'Inline図形
         Dim inlineWork As Word.InlineShape = Nothing         'Inline図形作業用
         Dim varMissing As Object = Nothing
-        Dim intIndex As Integer = 1                         '配列番号
+        Dim intIndex As Integer = 3                         '配列番号
+        Dim intDel As Integer = 0                           '削除用番号
         Dim intSame As Integer = 0                          '同一項目有り
         Dim minf() As minfHeaderTooter = Nothing            '配置情報
         Dim intAlignNo As Integer = 5                      'フッターの位置調整
@@ -1138,7 +1140,7 @@ EndSubReadHis:
         '   配置情報をクリア
         '*********************************************
         '１画面に上下２つなので、多めに設定
-        ReDim minf(7)                                           '配列を初期化
+        ReDim minf(9)                                           '配列を初期化
         For intNo = 0 To minf.Length - 1
             minf(intNo).strMoji = ""
             minf(intNo).intAlign = 0
@@ -1159,6 +1161,13 @@ EndSubReadHis:
         '   異常処理開始Try
         '*********************************************
         Try
+            docProgram = Globals.ThisAddIn.Application.ActiveDocument          '文書がないときは Catch へ
+            sgnPageHeight = docProgram.PageSetup.PageHeight
+            sgnPageWidth = docProgram.PageSetup.PageWidth
+            sgnHeaderDistance = docProgram.PageSetup.HeaderDistance
+            sgnFooterDistance = docProgram.PageSetup.FooterDistance
+            sgnLeftMargin = docProgram.PageSetup.LeftMargin
+            sgnRightMargin = docProgram.PageSetup.RightMargin
             ' Screen updating stays off while the view and selection jump between body, header and
             ' footer.
             objWord.ScreenUpdating = False
@@ -1219,9 +1228,10 @@ EndSubReadHis:
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngPageWidth + intAlignNo
                 End Select
                 ' Results go into minf before anything is drawn. GetSelectString returns 0 for the
-                ' file name and 1 for the page number, so those two always land in entries 0 and 1
-                ' and are written first. Every other slot takes the next free entry from 2 upward,
-                ' and six slots fill entries 2 to 7 exactly.
+                ' file name and 1 for the page number; in the footer they become 2 and 3. So those
+                ' land in entries 0 to 3 and are written first. Every other slot takes the next
+                ' free entry from 4 upward, and six slots fill entries 4 to 9 exactly.
+                If intSame > -1 And bolHeader = False Then intSame = intSame + 2 'フッターは 2 , 3
                 If intSame = -1 Then                   '項目が同一でない時
                     intIndex = intIndex + 1
                     minf(intIndex).strMoji = strMoji
@@ -1233,9 +1243,8 @@ EndSubReadHis:
                     minf(intIndex).intPatternNo = intNo
                     minf(intIndex).strShapeName = strShapeName
                 Else                                                    '項目が同一の時
-                    ' A second file-name or page-number slot overwrites the same fixed entry, so
-                    ' only the slot processed last is drawn. With a page number in both header and
-                    ' footer, the footer slot replaces the header one.
+                    ' ChkForm allows one file name or page number per header or footer, so each
+                    ' has a fixed entry of its own and the header's and footer's are both drawn.
                     minf(intSame).strMoji = strMoji
                     minf(intSame).intAlign = intAlign
                     minf(intSame).bolHeader = bolHeader
@@ -1251,7 +1260,8 @@ EndSubReadHis:
             '*********************************************
             For Each secSection In docProgram.Sections                              'すべてのセクションごとに繰り返します.
                 For Each hfhHeaderFooter In secSection.Headers
-                    For Each shpWork In hfhHeaderFooter.Shapes
+                    For intDel = hfhHeaderFooter.Shapes.Count To 1 Step -1                 '削除しても飛ばさないように後ろから
+                        shpWork = hfhHeaderFooter.Shapes(intDel)
                         If shpWork.Name.IndexOf(".benry") > -1 Then shpWork.Delete() 'テキストボックスを削除
                     Next
                 Next
@@ -1319,9 +1329,15 @@ EndSubReadHis:
                         If bolHeader = True Then
                             ' The current-page format adds a page number only to the primary
                             ' header or footer of the first section, with the number shown on the
-                            ' first page too.
+                            ' first page too. The one an earlier apply added there is deleted first.
+                            For intDel = docProgram.Sections(1).Headers(wdHeaderFooterPrimary).PageNumbers.Count To 1 Step -1
+                                docProgram.Sections(1).Headers(wdHeaderFooterPrimary).PageNumbers(intDel).Delete()  '前回のページ番号
+                            Next
                             docProgram.Sections(1).Headers(wdHeaderFooterPrimary).PageNumbers.Add(intAlign, True)        'ヘッダー
                         Else
+                            For intDel = docProgram.Sections(1).Footers(wdHeaderFooterPrimary).PageNumbers.Count To 1 Step -1
+                                docProgram.Sections(1).Footers(wdHeaderFooterPrimary).PageNumbers(intDel).Delete()  '前回のページ番号
+                            Next
                             docProgram.Sections(1).Footers(wdHeaderFooterPrimary).PageNumbers.Add(intAlign, True)        'フッター
                         End If
                     Else                                                        '現在のページ / 総ページ数
@@ -1407,22 +1423,22 @@ EndSubReadHis:
                         Select Case intPatternNo
                             Case 0                              'ヘッダー左
                                 sgnPresetX = infInp.sgnLeft * 28.8F - shpObject.Width / 2
-                                sgnPresetY = sgnHeaderDistance - objWord.Application.MillimetersToPoints(shpObject.Height) / 1.25
+                                sgnPresetY = sgnHeaderDistance - shpObject.Height / 1.25
                             Case 1                              'ヘッダー中央
                                 sgnPresetX = sgnPageWidth / 2 - shpObject.Width * 1.25
-                                sgnPresetY = sgnHeaderDistance - objWord.Application.MillimetersToPoints(shpObject.Height) / 1.25
+                                sgnPresetY = sgnHeaderDistance - shpObject.Height / 1.25
                             Case 2                              'ヘッダー右
                                 sgnPresetX = sgnPageWidth - shpObject.Width - sgnRightMargin - sgnLeftMargin
-                                sgnPresetY = sgnHeaderDistance - objWord.Application.MillimetersToPoints(shpObject.Height) / 1.25
+                                sgnPresetY = sgnHeaderDistance - shpObject.Height / 1.25
                             Case 3                              'フッター左
                                 sgnPresetX = infInp.sgnLeft * 28.8F - shpObject.Width / 2
-                                sgnPresetY = (sgnPageHeight / 28.8F) - sgnFooterDistance + (5)
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5)
                             Case 4                              'フッター中央
                                 sgnPresetX = sgnPageWidth / 2 - shpObject.Width
-                                sgnPresetY = (sgnPageHeight / 28.8F) - sgnFooterDistance + (5)
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5)
                             Case 5                              'フッター右
                                 sgnPresetX = sgnPageWidth - shpObject.Width - sgnRightMargin - sgnLeftMargin
-                                sgnPresetY = (sgnPageHeight / 28.8F) - sgnFooterDistance + (5 * sngLogoPar)
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5 * sngLogoPar)
                         End Select
                         ' Left and Top are set after scaling, so the width and height used in the
                         ' formulas above are the final ones.

@@ -264,9 +264,9 @@ Public Class frmSettingW
     End Sub
 
     Private Sub txtFileLogo_DragEnter(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragEnter
-        ' Any dragged data is accepted here. DragDrop does the checks for count, folder and
+        ' Only dropped files are accepted here. DragDrop does the checks for count, folder and
         ' extension.
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy Else e.Effect = DragDropEffects.None
     End Sub
     ''' <summary>
     ''' テキストボックスのKeyPressイベント

@@ -133,6 +133,7 @@ Public Class LayoutTests
                           Assert.Empty(header.PageNumbers)
                           d.cmbPageFormat.Text = CURR
                           d.cmdSetString.PerformClick()
+                          d.cmdSetString.PerformClick()
                           Dim pn As Word.PageNumber = doc.Sections(1).Footers(1).PageNumbers.Single()
                           Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphRight, CType(pn.Alignment, Word.WdParagraphAlignment))
                       End Sub)
@@ -143,15 +144,37 @@ Public Class LayoutTests
     <Fact>
     Public Sub ApplyAllSetsTheMarginsFirstAndTheHeaderAndFooterFromThem()
         Dim s As Session = WithSettings()
+        Dim strLogo As String = Session.MakeJpg("logo.jpg", 80, 40)
         s.Click(MENU, Sub(f)
                           Dim d As frmLayoytW = f
-                          SetSlots(d, NON, NON, NON, NON, COMPANY, NON)
+                          SetSlots(d, NON, PAGENO, NON, LOGO, COMPANY, PAGENO)
+                          d.txtFileLogo.Text = strLogo
                           d.cmdApplyAll.PerformClick()
                       End Sub)
         Assert.Equal(43.2, s.Doc.PageSetup.FooterDistance, 3)
         Dim box As Word.Shape = Shape(s.Doc, "shape.FooterCenter.benry")
         Assert.Equal(197.65, box.Left, 3)
         Assert.Equal(778.7, box.Top, 3)
+        Assert.Equal("{PAGE} / {NUMPAGES}", s.Doc.Sections(1).Headers(1).Range.Text)
+        Assert.Equal("{PAGE} / {NUMPAGES}", s.Doc.Sections(1).Footers(1).Range.Text)
+        Assert.Equal(803.7, Shape(s.Doc, "会社ロゴ").Top, 3)
+    End Sub
+
+    <Fact>
+    Public Sub WithNoDocumentOpenTheApplyButtonsDoNothingAndStayUsable()
+        Dim s As Session = WithSettings()
+        s.Doc.Close()
+        s.Click(MENU, Sub(f)
+                          Dim d As frmLayoytW = f
+                          SetSlots(d, NON, NON, NON, NON, COMPANY, NON)
+                          d.cmdApply.PerformClick()
+                          d.cmdSetString.PerformClick()
+                          Dim doc As Word.Document = s.Word.Documents.Add()
+                          d.cmdApplyAll.PerformClick()
+                          Assert.Equal(43.2, doc.PageSetup.FooterDistance, 3)
+                          Assert.Equal("ガルラ商事", Shape(doc, "shape.FooterCenter.benry").TextFrame.TextRange.Text)
+                      End Sub)
+        Assert.Empty(s.Messages)
     End Sub
 
     <Fact>
@@ -213,6 +236,7 @@ Public Class LayoutTests
                           Session.Drop(d.txtFileLogo, strLogo, strPng)
                           Session.Drop(d.txtFileLogo, Session.DocFolder)
                           Session.Drop(d.txtFileLogo, strPng)
+                          Session.Drop(d.txtFileLogo, New DataObject(DataFormats.Text, "logo.jpg"))
                           Assert.Equal(strLogo, d.txtFileLogo.Text)
                           Session.Raise(d.lblFileLogo, "DoubleClick", EventArgs.Empty)
                       End Sub)

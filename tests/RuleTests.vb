@@ -12,7 +12,7 @@ Public Class RuleTests
         Assert.Equal(eRetCode.ok, pGetSaveSetting(eGetSave.eGet, ist))
         Assert.Equal({3.5F, 2.0F, 8.0F}, {ist.sgnColW, ist.sgnRowH, ist.sgnFontSize})
         Assert.Equal("A:B", ist.strFontName)
-        Assert.Null(ist.strFontBold)
+        Assert.Equal("", ist.strFontBold)
         Session.WriteSettings(pGetSettingFolderBENRY(), "aldafenBenry_Setting.ini", "COL_WIDTH:150", "ROW_HEIGHT:12", "FONT_SIZE:150")
         pGetSaveSetting(eGetSave.eGet, ist)
         Assert.Equal({99.0F, 9.0F, 99.0F}, {ist.sgnColW, ist.sgnRowH, ist.sgnFontSize})
@@ -57,6 +57,11 @@ Public Class RuleTests
         Dim s As Session = New Session().Load()
         Dim ist As pinfSetting = Nothing
         pGetSaveSetting(eGetSave.eGet, ist)
+        Dim ret As eRetCode
+        s.Run(Sub() ret = pGetSaveSetting(eGetSave.eSave, ist))
+        Assert.Equal(eRetCode.ok, ret)
+        Assert.Empty(s.Messages)
+        Assert.Equal("FONT_BOLD:", Session.ReadSettings(pGetSettingFolderBENRY(), "aldafenBenry_Setting.ini").Last())
         ist.strCompanyName = " ガルラ商事①㈱ "
         ist.strFooter = "署名"
         ist.strFontBold = "太字"

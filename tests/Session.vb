@@ -159,11 +159,14 @@ Friend Class Session
         If f.KeyPreview Then Raise(f, "KeyDown", New KeyEventArgs(key))
     End Sub
 
-    ''' <summary>Drops files on a control as Windows does: nothing reaches a control that does not
-    ''' allow drops, and the drop follows a DragEnter that accepted it.</summary>
+    ''' <summary>Drops files (or, with a DataObject, any data) on a control as Windows does: nothing
+    ''' reaches a control that does not allow drops, and the drop follows a DragEnter that accepted it.</summary>
     Friend Shared Sub Drop(ByVal ctl As Control, ParamArray files As String())
+        Drop(ctl, New DataObject(DataFormats.FileDrop, files))
+    End Sub
+
+    Friend Shared Sub Drop(ByVal ctl As Control, ByVal data As DataObject)
         If Not ctl.AllowDrop Then Return
-        Dim data As New DataObject(DataFormats.FileDrop, files)
         Dim e As New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy Or DragDropEffects.Move, DragDropEffects.None)
         Raise(ctl, "DragEnter", e)
         If e.Effect = DragDropEffects.None Then Return

@@ -51,6 +51,8 @@ Public Class SettingTests
                           Dim d As frmSettingW = f
                           d.cmdRef.PerformClick()
                           d.txtFileLogo.Text = strLogo
+                          Session.Drop(d.txtFileLogo, New DataObject(DataFormats.Text, "logo.jpg"))
+                          Assert.Equal(strLogo, d.txtFileLogo.Text)
                           d.cmdRef.PerformClick()
                           Session.Raise(d.lblFileLogFolder, "DoubleClick", EventArgs.Empty)
                           d.cmdFolderSetting.PerformClick()

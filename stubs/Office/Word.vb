@@ -502,10 +502,17 @@ Namespace Microsoft.Office.Interop.Word
         Private ReadOnly mList As New List(Of PageNumber)
 
         Public Function Add(Optional ByVal PageNumberAlignment As Integer = 1, Optional ByVal FirstPage As Boolean = True) As PageNumber
-            Dim pn As New PageNumber(PageNumberAlignment, FirstPage)
+            Dim pn As New PageNumber(mList, PageNumberAlignment, FirstPage)
             mList.Add(pn)
             Return pn
         End Function
+
+        ''' <summary>1-based, as in Word.</summary>
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As PageNumber
+            Get
+                Return mList(Index - 1)
+            End Get
+        End Property
 
         Protected Overrides Function Items() As IEnumerable(Of PageNumber)
             Return mList
@@ -513,12 +520,18 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class PageNumber
+        Private ReadOnly mList As List(Of PageNumber)
         Public ReadOnly Alignment As Integer
         Public ReadOnly FirstPage As Boolean
 
-        Friend Sub New(ByVal alignment As Integer, ByVal firstPage As Boolean)
+        Friend Sub New(ByVal list As List(Of PageNumber), ByVal alignment As Integer, ByVal firstPage As Boolean)
+            mList = list
             Me.Alignment = alignment
             Me.FirstPage = firstPage
+        End Sub
+
+        Public Sub Delete()
+            mList.Remove(Me)
         End Sub
     End Class
 
@@ -543,6 +556,13 @@ Namespace Microsoft.Office.Interop.Word
             mDoc.HeaderFooterShapes.Add(shp)
             Return shp
         End Function
+
+        ''' <summary>1-based, as in Word.</summary>
+        Default Public ReadOnly Property Item(ByVal Index As Object) As Shape
+            Get
+                Return mDoc.HeaderFooterShapes(CInt(Index) - 1)
+            End Get
+        End Property
 
         Protected Overrides Function Items() As IEnumerable(Of Shape)
             Return mDoc.HeaderFooterShapes
