@@ -12,7 +12,7 @@ Public Class frmLayoytW
     '   構造体定義
     '**********************************************
     ''' <summary>ヘッダフッタの位置パターン用</summary>
-    Private Structure minfHeaderTooter
+    Private Structure minfHeaderFooter
         ''' <summary>
         ''' This is the text to draw, or the marker for the file name, page number or logo.
         ''' </summary>
@@ -96,7 +96,7 @@ Public Class frmLayoytW
     ''' <summary>各項目の設定 , フッター署名</summary>
     Private Const mMSG_SIGNATURE As String = "文字 : 署名"
     ''' <summary>各項目の設定 , Confidential</summary>
-    Private Const mMSG_CONDIDENTIAL As String = "文字 : (Confidential)"
+    Private Const mMSG_CONFIDENTIAL As String = "文字 : (Confidential)"
     ''' <summary>各項目の設定 , 社外秘</summary>
     Private Const mMSG_社外秘 As String = "文字 : [社外秘(公開不可)]"
     '**********************************************************************
@@ -159,7 +159,7 @@ Public Class frmLayoytW
         '   編集対象変数
         '******************************************
         Dim infPs As pinfSettingLayout = Nothing                                    '書式設定の設定
-        Dim strFileTmplate As String = ""                                       'ロゴファイル
+        Dim strFileLogo As String = ""                                       'ロゴファイル
         '******************************************
         '設定情報を取得する
         '******************************************
@@ -171,11 +171,11 @@ Public Class frmLayoytW
         Else
             SetSetting(infPs, False)                                                '設定の反映
         End If
-        pRetVal = pGetSaveSettingFileLogo(eGetSave.eGet, strFileTmplate)        '会社ロゴファイル取得
+        pRetVal = pGetSaveSettingFileLogo(eGetSave.eGet, strFileLogo)        '会社ロゴファイル取得
         If pRetVal = eRetCode.failed Then
             txtFileLogo.Text = ""
         Else
-            txtFileLogo.Text = strFileTmplate
+            txtFileLogo.Text = strFileLogo
         End If
         GetSaveSettingHistory(eGetSave.eGet)                                    '履歴の設定
 ' Both the first load and a repeated Shown end here, so buttons are re-enabled and redraw turned
@@ -587,7 +587,7 @@ EndSub:
     '   入力 :
     '   備考 : ロゴファイル(jpg)を設定する
     '**********************************************************************
-    Private Sub txtFileTemplate_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragDrop
+    Private Sub txtFileLogo_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragDrop
         Dim strErrorMsg As String = ""
         Dim fileAttr As IO.FileAttributes = IO.File.GetAttributes("C:\")
         Dim strMasFile() As String = Nothing        'ファイル名
@@ -624,7 +624,7 @@ EndSub:
     '   入力 :
     '   備考 : 
     '**********************************************************************
-    Private Sub txtFileTemplate_DragEnter(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragEnter
+    Private Sub txtFileLogo_DragEnter(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragEnter
         ' Only dropped files are accepted, as Copy; the type checks happen on drop.
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy Else e.Effect = DragDropEffects.None
     End Sub
@@ -1114,20 +1114,19 @@ EndSubReadHis:
         Dim intAlign As Integer = 0                         '左:wdAlignPageNumberLeft  中央:wdAlignPageNumberCenter 右:wdAlignPageNumberRight
         Dim sgnPresetX As Single = 0                        '位置 X
         Dim sgnPresetY As Single = 0                        '位置 Y
-        ' Despite the names, intPageWidth (25) is the text box height and intPageHeight (200) its
-        ' width. AddTextbox below takes them in that order, and sngPageHeight is used to centre
+        ' AddTextbox below takes the width, then the height, and sngBoxWidth is used to centre
         ' and right-align the 200-point box.
-        Dim intPageWidth As Integer = 25                    'テキストボックスの高さ
-        Dim intPageHeight As Integer = 200                  'テキストボックスの幅
-        Dim sngPageWidth As Single = intPageWidth
-        Dim sngPageHeight As Single = intPageHeight
+        Dim intBoxHeight As Integer = 25                    'テキストボックスの高さ
+        Dim intBoxWidth As Integer = 200                  'テキストボックスの幅
+        Dim sngBoxHeight As Single = intBoxHeight
+        Dim sngBoxWidth As Single = intBoxWidth
         Dim inlineImg As Word.InlineShape = Nothing         'Inline図形
         Dim inlineWork As Word.InlineShape = Nothing         'Inline図形作業用
         Dim varMissing As Object = Nothing
         Dim intIndex As Integer = 3                         '配列番号
         Dim intDel As Integer = 0                           '削除用番号
         Dim intSame As Integer = 0                          '同一項目有り
-        Dim minf() As minfHeaderTooter = Nothing            '配置情報
+        Dim minf() As minfHeaderFooter = Nothing            '配置情報
         Dim intAlignNo As Integer = 5                      'フッターの位置調整
         Dim bolFind As Boolean = False                      '探す
         Dim sngLogoX As Single = 0                          'ロゴ位置X
@@ -1191,7 +1190,7 @@ EndSubReadHis:
                         bolHeader = True
                         ' This centres the 200-point box. On a 595.3-point-wide page, X = 297.65 -
                         ' 100 = 197.65.
-                        sgnPresetX = sgnPageWidth / 2 - sngPageHeight / 2
+                        sgnPresetX = sgnPageWidth / 2 - sngBoxWidth / 2
                         sgnPresetY = sgnHeaderDistance
                     Case 2                              'ヘッダー右
                         strMoji = GetSelectString(infInp.strTopR, intSame)
@@ -1200,7 +1199,7 @@ EndSubReadHis:
                         bolHeader = True
                         ' This keeps the box's right edge at the right margin: 595.3 - 200 - 0.5 ×
                         ' 28.8 = 380.9, so the box ends at 580.9.
-                        sgnPresetX = sgnPageWidth - sngPageHeight - infInp.sgnRight * 28.8F
+                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * 28.8F
                         sgnPresetY = sgnHeaderDistance
                     Case 3                              'フッター左
                         strMoji = GetSelectString(infInp.strLowL, intSame)
@@ -1211,21 +1210,21 @@ EndSubReadHis:
                         ' The bottom edge of the 25-point box sits intAlignNo (5) points below the
                         ' footer distance line. With a page height of 841.9 and a footer distance
                         ' of 43.2, Y = 841.9 - 43.2 - 25 + 5 = 778.7, and the box ends at 803.7.
-                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngPageWidth + intAlignNo
+                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngBoxHeight + intAlignNo
                     Case 4                              'フッター中央
                         strMoji = GetSelectString(infInp.strLowC, intSame)
                         strShapeName = "shape.FooterCenter.benry"
                         intAlign = wdAlignPageNumberCenter       '中央寄せ
                         bolHeader = False
-                        sgnPresetX = sgnPageWidth / 2 - sngPageHeight / 2
-                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngPageWidth + intAlignNo
+                        sgnPresetX = sgnPageWidth / 2 - sngBoxWidth / 2
+                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngBoxHeight + intAlignNo
                     Case 5                              'フッター右
                         strMoji = GetSelectString(infInp.strLowR, intSame)
                         strShapeName = "shape.FooterRight.benry"
                         intAlign = wdAlignPageNumberRight       '右寄せ
                         bolHeader = False
-                        sgnPresetX = sgnPageWidth - sngPageHeight - infInp.sgnRight * 28.8F
-                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngPageWidth + intAlignNo
+                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * 28.8F
+                        sgnPresetY = sgnPageHeight - sgnFooterDistance - sngBoxHeight + intAlignNo
                 End Select
                 ' Results go into minf before anything is drawn. GetSelectString returns 0 for the
                 ' file name and 1 for the page number; in the footer they become 2 and 3. So those
@@ -1449,9 +1448,9 @@ EndSubReadHis:
                     ' The text box goes into the first section's primary header or footer at the
                     ' preset position, 200 points wide and 25 high.
                     If bolHeader = True Then
-                        shpObject = docProgram.Sections(1).Headers(wdHeaderFooterPrimary).Shapes.AddTextbox(msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intPageHeight, intPageWidth)
+                        shpObject = docProgram.Sections(1).Headers(wdHeaderFooterPrimary).Shapes.AddTextbox(msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intBoxWidth, intBoxHeight)
                     Else                                                                                            'フッター
-                        shpObject = docProgram.Sections(1).Footers(wdHeaderFooterPrimary).Shapes.AddTextbox(msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intPageHeight, intPageWidth)
+                        shpObject = docProgram.Sections(1).Footers(wdHeaderFooterPrimary).Shapes.AddTextbox(msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intBoxWidth, intBoxHeight)
                     End If
                     ' The ".benry" suffix of this name is what the cleanup loop uses to delete the
                     ' box on the next apply.
@@ -1505,7 +1504,7 @@ EndSubReadHis:
                     GetSelectString = "作成日 : " & Now.ToString("yyyy/MM/dd")
                 Case mMSG_SIGNATURE
                     GetSelectString = piSt.strFooter
-                Case mMSG_CONDIDENTIAL
+                Case mMSG_CONFIDENTIAL
                     GetSelectString = "(Confidential)"
                 Case mMSG_社外秘
                     GetSelectString = "[社外秘(公開不可)]"
@@ -1539,7 +1538,7 @@ EndSubReadHis:
         cmbTopL.Items.Add(mMSG_FILE_NAME)
         cmbTopL.Items.Add(mMSG_CREATE_DATE)
         cmbTopL.Items.Add(mMSG_SIGNATURE)
-        cmbTopL.Items.Add(mMSG_CONDIDENTIAL)
+        cmbTopL.Items.Add(mMSG_CONFIDENTIAL)
         cmbTopL.Items.Add(mMSG_社外秘)
         For intNo = 0 To cmbTopL.Items.Count - 1
             cmbTopC.Items.Add(cmbTopL.Items(intNo))
@@ -1601,16 +1600,16 @@ EndSubReadHis:
         Dim intPatternNo As Integer = 0                     '現在の配置番号 0:ヘッダー左 , 1:中央 , 2:右 , 3:フッター左 , 4:中央 , 5:右
         Dim sngTextBoxWidthW As Single = docProgram.PageSetup.PageWidth / 6             'テキストボックスの幅
         Dim sngTextBoxHeightW As Single = docProgram.PageSetup.PageWidth / 28.8 / 4      'テキストボックスの高さ
-        Dim intPageWidth As Integer = 25                    'テキストボックスの高さ
-        Dim intPageHeight As Integer = 200                  'テキストボックスの幅
-        Dim sngPageWidth As Single = intPageWidth
-        Dim sngPageHeight As Single = intPageHeight
+        Dim intBoxHeight As Integer = 25                    'テキストボックスの高さ
+        Dim intBoxWidth As Integer = 200                  'テキストボックスの幅
+        Dim sngBoxHeight As Single = intBoxHeight
+        Dim sngBoxWidth As Single = intBoxWidth
         Dim inlineImg As Word.InlineShape = Nothing         'Inline図形
         Dim inlineWork As Word.InlineShape = Nothing         'Inline図形作業用
         Dim varMissing As Object = Nothing
         Dim intIndex As Integer = 1                         '配列番号
         Dim intSame As Integer = 0                          '同一項目有り
-        Dim minf(7) As minfHeaderTooter                     '配置情報
+        Dim minf(7) As minfHeaderFooter                     '配置情報
         Dim intSeekView As Integer = 0                      '切替用 wdSeekCurrentPageHeader Or wdSeekCurrentPageFooter
         Dim intAlignNo As Integer = 5                      'フッターの位置調整
         Dim bolFind As Boolean = False                      '探す
@@ -1657,7 +1656,7 @@ EndSubReadHis:
                         strShapeName = "shape.HeaderCenter"
                         intAlign = Word.WdParagraphAlignment.wdAlignParagraphCenter       '中央寄せ
                         bolHeader = True
-                        sgnPresetX = sgnPageWidth / 2 - sngPageWidth / 2
+                        sgnPresetX = sgnPageWidth / 2 - sngBoxHeight / 2
                         sgnPresetY = sgnHeaderDistance
                         intSeekView = Word.WdSeekView.wdSeekCurrentPageHeader
                     Case 2                              'ヘッダー右
@@ -1665,7 +1664,7 @@ EndSubReadHis:
                         strShapeName = "shape.HeaderRight"
                         intAlign = Word.WdParagraphAlignment.wdAlignParagraphRight       '右寄せ
                         bolHeader = True
-                        sgnPresetX = sgnPageWidth - sngPageWidth - infInp.sgnRight * 28.8
+                        sgnPresetX = sgnPageWidth - sngBoxHeight - infInp.sgnRight * 28.8
                         sgnPresetY = sgnHeaderDistance
                         intSeekView = Word.WdSeekView.wdSeekCurrentPageHeader
                     Case 3                              'フッター左
@@ -1681,7 +1680,7 @@ EndSubReadHis:
                         strShapeName = "shape.FooterCenter"
                         intAlign = Word.WdParagraphAlignment.wdAlignParagraphCenter       '中央寄せ
                         bolHeader = False
-                        sgnPresetX = sgnPageWidth / 2 - sngPageWidth / 2
+                        sgnPresetX = sgnPageWidth / 2 - sngBoxHeight / 2
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngTextBoxHeightW + intAlignNo
                         intSeekView = Word.WdSeekView.wdSeekCurrentPageFooter
                     Case 5                              'フッター右
@@ -1689,7 +1688,7 @@ EndSubReadHis:
                         strShapeName = "shape.FooterRight"
                         intAlign = Word.WdParagraphAlignment.wdAlignParagraphRight       '右寄せ
                         bolHeader = False
-                        sgnPresetX = sgnPageWidth - sngPageWidth - infInp.sgnRight * 28.8
+                        sgnPresetX = sgnPageWidth - sngBoxHeight - infInp.sgnRight * 28.8
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngTextBoxHeightW + intAlignNo
                         intSeekView = Word.WdSeekView.wdSeekCurrentPageFooter
                 End Select
@@ -1914,9 +1913,9 @@ EndSubReadHis:
                     End If
                 Else
                     If bolHeader = True Then
-                        shpObject = docProgram.Sections(1).Headers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intPageHeight, intPageWidth)
+                        shpObject = docProgram.Sections(1).Headers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intBoxWidth, intBoxHeight)
                     Else                                                                                            'フッター
-                        shpObject = docProgram.Sections(1).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intPageHeight, intPageWidth)
+                        shpObject = docProgram.Sections(1).Footers(Word.WdHeaderFooterIndex.wdHeaderFooterPrimary).Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, sgnPresetX, sgnPresetY, intBoxWidth, intBoxHeight)
                     End If
                     shpObject.Name = strShapeName
                     shpObject.Select()

@@ -99,13 +99,13 @@ Public Class frmSettingW
     Private Sub cmdRef_Click(sender As Object, e As EventArgs) Handles cmdRef.Click
         Dim strFile As String = Me.txtFileLogo.Text.Trim()
         Dim strInitDir As String = ""
-        Dim strPathName As String = ""
+        Dim strFileName As String = ""
         If strFile.Length = 0 Then
             strFile = pOpenFileDialog("C:\", "jpg", "")
         Else
             strInitDir = pGetFilePathName2PathNameNet(strFile)
-            strPathName = pGetFilePathName2FileNameNet(strFile)
-            strFile = pOpenFileDialog(strInitDir, "jpg", strPathName)
+            strFileName = pGetFilePathName2FileNameNet(strFile)
+            strFile = pOpenFileDialog(strInitDir, "jpg", strFileName)
         End If
         If strFile.Length = 0 Then
             Exit Sub
@@ -230,7 +230,7 @@ Public Class frmSettingW
     ''' <remarks></remarks>
     Private Sub txtFileLogo_DragDrop(sender As Object, e As DragEventArgs) Handles txtFileLogo.DragDrop
         Dim strAns As String = ""
-        Dim strAtt As System.IO.FileAttributes = System.IO.File.GetAttributes("C:\")
+        Dim fileAttr As System.IO.FileAttributes = System.IO.File.GetAttributes("C:\")
         Dim strFiles As String()
         Dim strExten As String = ""
 
@@ -242,8 +242,8 @@ Public Class frmSettingW
             strAns = "複数は設定できません."
         Else
             'フォルダはNG
-            strAtt = System.IO.File.GetAttributes(strFiles(0))
-            If (strAtt And System.IO.FileAttributes.Directory) = System.IO.FileAttributes.Directory Then
+            fileAttr = System.IO.File.GetAttributes(strFiles(0))
+            If (fileAttr And System.IO.FileAttributes.Directory) = System.IO.FileAttributes.Directory Then
                 strAns = "フォルダは追加できませんでした."
             Else
                 ' The extension is lower-cased, so "JPG" is accepted while "jpeg" is refused.
