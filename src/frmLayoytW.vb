@@ -1055,15 +1055,15 @@ EndSubReadHis:
             docActive = Globals.ThisAddIn.Application.ActiveDocument        '文書がないときは Catch へ
             With docActive.PageSetup
                 '余白を設定します.
-                .TopMargin = infInp.sgnTop * 28.8F + 18              '上部余白
-                .HeaderDistance = infInp.sgnTop * 28.8F              'ヘッダー位置
+                .TopMargin = infInp.sgnTop * psgn変換定数 + 18          '上部余白
+                .HeaderDistance = infInp.sgnTop * psgn変換定数          'ヘッダー位置
                 ' The bottom margin keeps 25 points beyond the footer distance: 1.5 gives
                 ' FooterDistance 43.2 and BottomMargin 68.2.
-                .BottomMargin = infInp.sgnUnder * 28.8F + 25         '底辺余白
-                .FooterDistance = infInp.sgnUnder * 28.8F            'フッター位置
+                .BottomMargin = infInp.sgnUnder * psgn変換定数 + 25     '底辺余白
+                .FooterDistance = infInp.sgnUnder * psgn変換定数        'フッター位置
                 ' Left and right are plain conversions: 0.5 gives 14.4 points.
-                .LeftMargin = infInp.sgnLeft * 28.8F                 '左余白
-                .RightMargin = infInp.sgnRight * 28.8F               '右余白
+                .LeftMargin = infInp.sgnLeft * psgn変換定数             '左余白
+                .RightMargin = infInp.sgnRight * psgn変換定数           '右余白
             End With
         Catch ex As Exception
         End Try
@@ -1181,7 +1181,7 @@ EndSubReadHis:
                         strShapeName = "shape.HeaderLeft.benry"
                         intAlign = wdAlignPageNumberLeft       '左寄せ
                         bolHeader = True
-                        sgnPresetX = infInp.sgnLeft * 28.8F
+                        sgnPresetX = infInp.sgnLeft * psgn変換定数
                         sgnPresetY = sgnHeaderDistance
                     Case 1                              'ヘッダー中央
                         strMoji = GetSelectString(infInp.strTopC, intSame)
@@ -1199,14 +1199,14 @@ EndSubReadHis:
                         bolHeader = True
                         ' This keeps the box's right edge at the right margin: 595.3 - 200 - 0.5 ×
                         ' 28.8 = 380.9, so the box ends at 580.9.
-                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * 28.8F
+                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * psgn変換定数
                         sgnPresetY = sgnHeaderDistance
                     Case 3                              'フッター左
                         strMoji = GetSelectString(infInp.strLowL, intSame)
                         strShapeName = "shape.FooterLeft.benry"
                         intAlign = wdAlignPageNumberLeft       '左寄せ
                         bolHeader = False
-                        sgnPresetX = infInp.sgnLeft * 28.8F
+                        sgnPresetX = infInp.sgnLeft * psgn変換定数
                         ' The bottom edge of the 25-point box sits intAlignNo (5) points below the
                         ' footer distance line. With a page height of 841.9 and a footer distance
                         ' of 43.2, Y = 841.9 - 43.2 - 25 + 5 = 778.7, and the box ends at 803.7.
@@ -1223,7 +1223,7 @@ EndSubReadHis:
                         strShapeName = "shape.FooterRight.benry"
                         intAlign = wdAlignPageNumberRight       '右寄せ
                         bolHeader = False
-                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * 28.8F
+                        sgnPresetX = sgnPageWidth - sngBoxWidth - infInp.sgnRight * psgn変換定数
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngBoxHeight + intAlignNo
                 End Select
                 ' Results go into minf before anything is drawn. GetSelectString returns 0 for the
@@ -1421,7 +1421,7 @@ EndSubReadHis:
                         End If
                         Select Case intPatternNo
                             Case 0                              'ヘッダー左
-                                sgnPresetX = infInp.sgnLeft * 28.8F - shpObject.Width / 2
+                                sgnPresetX = infInp.sgnLeft * psgn変換定数 - shpObject.Width / 2
                                 sgnPresetY = sgnHeaderDistance - shpObject.Height / 1.25
                             Case 1                              'ヘッダー中央
                                 sgnPresetX = sgnPageWidth / 2 - shpObject.Width * 1.25
@@ -1430,14 +1430,14 @@ EndSubReadHis:
                                 sgnPresetX = sgnPageWidth - shpObject.Width - sgnRightMargin - sgnLeftMargin
                                 sgnPresetY = sgnHeaderDistance - shpObject.Height / 1.25
                             Case 3                              'フッター左
-                                sgnPresetX = infInp.sgnLeft * 28.8F - shpObject.Width / 2
-                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5)
+                                sgnPresetX = infInp.sgnLeft * psgn変換定数 - shpObject.Width / 2
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + intAlignNo
                             Case 4                              'フッター中央
                                 sgnPresetX = sgnPageWidth / 2 - shpObject.Width
-                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5)
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + intAlignNo
                             Case 5                              'フッター右
                                 sgnPresetX = sgnPageWidth - shpObject.Width - sgnRightMargin - sgnLeftMargin
-                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (5 * sngLogoPar)
+                                sgnPresetY = sgnPageHeight - sgnFooterDistance + (intAlignNo * sngLogoPar)
                         End Select
                         ' Left and Top are set after scaling, so the width and height used in the
                         ' formulas above are the final ones.
@@ -1898,13 +1898,13 @@ EndSubReadHis:
                                         sgnPresetY = sgnHeaderDistance - objWord.Application.MillimetersToPoints(shpObject.Height) / 1.25
                                     Case 3                              'フッター左
                                         sgnPresetX = infInp.sgnLeft * 28.8 - shpObject.Width / 2
-                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + (5)
+                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + intAlignNo
                                     Case 4                              'フッター中央
                                         sgnPresetX = sgnPageWidth / 2 - shpObject.Width
-                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + (5)
+                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + intAlignNo
                                     Case 5                              'フッター右
                                         sgnPresetX = sgnPageWidth - (shpObject.Width * 2)
-                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + (5)
+                                        sgnPresetY = sgnPageHeight / 28.8 - sgnFooterDistance + intAlignNo
                                 End Select
                                 shpObject.Left = sgnPresetX
                                 shpObject.Top = sgnPresetY
