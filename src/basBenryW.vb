@@ -127,12 +127,10 @@ Module basBenryW
         Dim strFileSN As String
         Dim strBuf As String
         Dim intP As Integer = 0
-        Dim curDoubleInp As Double = Nothing
         Dim strIni As String
         Dim strRes As String = ""
         Dim douV As Double = 0
         Dim strErr As String = ""
-        Dim bolVL2 As Boolean = False
         '-----
         strFileSN = pAdd_PathFile(strFolder, mSETTING_BENRY & "_Setting.ini")
         '-----
@@ -171,7 +169,6 @@ Module basBenryW
                             ' lines, are skipped.
                             strIni = Mid(strBuf, 1, intP)
                             strRes = Mid(strBuf, intP + 1)
-                            If (UCase(strRes) = "TRUE") Then bolVL2 = True Else bolVL2 = False
                             douV = pIn2Number(strRes)
 
                             ' The "# File Make Date:" line splits into a key that no case matches,
@@ -204,8 +201,7 @@ Module basBenryW
                                 Case "FONT_NAME:"
                                     rist.strFontName = strRes
                                 Case "FONT_BOLD:"
-                                    ' The value is stored as the raw text; bolVL2 is computed for
-                                    ' each line but not stored.
+                                    ' The value is stored as the raw text.
                                     rist.strFontBold = strRes
                             End Select
                         End If
@@ -285,12 +281,9 @@ Module basBenryW
         Dim strFileSN As String
         Dim strBuf As String
         Dim intP As Integer = 0
-        Dim curDoubleInp As Double = Nothing
         Dim strIni As String
         Dim strRes As String = ""
-        Dim douV As Double = 0
         Dim strErr As String = ""
-        Dim bolVL2 As Boolean = False
         '-----
         strFileSN = pAdd_PathFile(strFolder, mSETTING_BENRY & "_FileLogo.ini")
         '-----
@@ -314,8 +307,6 @@ Module basBenryW
                         ' "FILE_LOG:C:\a.png" gives key "FILE_LOG:" and value "C:\a.png".
                         strIni = Mid(strBuf, 1, intP)
                         strRes = Mid(strBuf, intP + 1)
-                        If (UCase(strRes) = "TRUE") Then bolVL2 = True Else bolVL2 = False
-                        douV = pIn2Number(strRes)
 
                         Select Case strIni
                             Case "FILE_LOG:"
@@ -381,12 +372,9 @@ Module basBenryW
         Dim strFileSN As String
         Dim strBuf As String
         Dim intP As Integer = 0
-        Dim curDoubleInp As Double = Nothing
         Dim strIni As String
         Dim strRes As String = ""
-        Dim douV As Double = 0
         Dim strErr As String = ""
-        Dim bolVL2 As Boolean = False
         '-----
         strFileSN = pAdd_PathFile(strFolder, pGetApp2RouteExecuteName() & "_SettingTeplateW.ini")
         '-----
@@ -407,8 +395,6 @@ Module basBenryW
                     If (intP > 0) Then
                         strIni = Mid(strBuf, 1, intP)
                         strRes = Mid(strBuf, intP + 1)
-                        If (UCase(strRes) = "TRUE") Then bolVL2 = True Else bolVL2 = False
-                        douV = pIn2Number(strRes)
 
                         Select Case strIni
                             Case "FILE_NAME_TEMPLATE:"
@@ -476,12 +462,10 @@ Module basBenryW
         Dim strFileSN As String
         Dim strBuf As String
         Dim intP As Integer = 0
-        Dim curDoubleInp As Double = Nothing
         Dim strIni As String
         Dim strRes As String = ""
         Dim douV As Double = 0
         Dim strErr As String = ""
-        Dim bolVL2 As Boolean = False
         '-----
         strFileSN = pAdd_PathFile(strFolder, pGetApp2RouteExecuteName() & "_SettingPint.ini")
         '-----
@@ -506,7 +490,6 @@ Module basBenryW
                     If (intP > 0) Then
                         strIni = Mid(strBuf, 1, intP)
                         strRes = Mid(strBuf, intP + 1)
-                        If (UCase(strRes) = "TRUE") Then bolVL2 = True Else bolVL2 = False
                         douV = pIn2Number(strRes)
 
                         Select Case strIni

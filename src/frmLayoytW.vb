@@ -942,7 +942,6 @@ EndSub:
         Dim strFilePath As String = ""            '書き込みファイル名
         Dim strWork As String = ""                '書き込み情報
         Dim intNo As Integer = 0                    '番号
-        Dim dblDate As Double = 0                   '日付
         Dim strErrorMsg As String = ""              'エラーメッセージ
         '********************************************
         '   パス生成
@@ -1044,8 +1043,6 @@ EndSubReadHis:
         '*********************************************
         '   変数定義
         '*********************************************
-        Dim strErrorMsg As String = ""                      'エラーメッセージ
-        Dim objWord As Word.Application = Globals.ThisAddIn.Application         'Word本体
         ' This works on whichever document is active at the moment of the click.
         Dim docActive As Word.Document = Nothing          '対象のドキュメント
         '*********************************************
@@ -1084,7 +1081,6 @@ EndSubReadHis:
         Dim strMoji As String = ""                          '設定文字
         Dim strMsg As String = ""                   'メッセージ
         Dim objWord As Word.Application = Globals.ThisAddIn.Application         'Word本体
-        Dim docActive As Word.Document = Nothing            '作業用
         Dim docProgram As Word.Document = Nothing          '対象のドキュメント
         Dim shpObject As Word.Shape = Nothing               'テキストボックス
         Dim shpWork As Word.Shape = Nothing                 'テキストボックス作業用
@@ -1121,20 +1117,16 @@ EndSubReadHis:
         Dim sngBoxHeight As Single = intBoxHeight
         Dim sngBoxWidth As Single = intBoxWidth
         Dim inlineImg As Word.InlineShape = Nothing         'Inline図形
-        Dim inlineWork As Word.InlineShape = Nothing         'Inline図形作業用
-        Dim varMissing As Object = Nothing
         Dim intIndex As Integer = 3                         '配列番号
         Dim intDel As Integer = 0                           '削除用番号
         Dim intSame As Integer = 0                          '同一項目有り
         Dim minf() As minfHeaderFooter = Nothing            '配置情報
         Dim intAlignNo As Integer = 5                      'フッターの位置調整
         Dim bolFind As Boolean = False                      '探す
-        Dim sngLogoX As Single = 0                          'ロゴ位置X
         ' In VB the / operator yields a fraction here, so 50 gives 0.5. A value of 100 gives 1,
         ' and then the height is left untouched.
         Dim sngLogoPar As Single = infInp.intLogoPar / 100                        'ロゴ縮尺
         Dim sngFontSizeP As Single = 0                      'ロゴの最大高さ
-        Dim sngFontSizeL As Single = 0
         '*********************************************
         '   配置情報をクリア
         '*********************************************
@@ -1583,8 +1575,6 @@ EndSubReadHis:
         Dim sgnPageWidth As Single = docProgram.PageSetup.PageWidth             '用紙横幅
         Dim sgnHeaderDistance As Single = docProgram.PageSetup.HeaderDistance
         Dim sgnFooterDistance As Single = docProgram.PageSetup.FooterDistance
-        Dim sgnLeftMargin As Single = docProgram.PageSetup.LeftMargin
-        Dim sgnRightMargin As Single = docProgram.PageSetup.RightMargin
         '*********************************************
         '   コントロール用組変数
         '*********************************************
@@ -1594,23 +1584,19 @@ EndSubReadHis:
         Dim intEnd As Integer = 5                           '終了番号
         Dim strShapeName As String = ""                     'テキストボックス名
         Dim intAlign As Integer = 0                         '左:wdAlignParagraphLeft  中央:wdAlignParagraphCenter 右:wdAlignParagraphRight
-        Dim intPresetW As Integer = 0
         Dim sgnPresetX As Single = 0                        '位置 X
         Dim sgnPresetY As Single = 0                        '位置 Y
         Dim intPatternNo As Integer = 0                     '現在の配置番号 0:ヘッダー左 , 1:中央 , 2:右 , 3:フッター左 , 4:中央 , 5:右
-        Dim sngTextBoxWidthW As Single = docProgram.PageSetup.PageWidth / 6             'テキストボックスの幅
         Dim sngTextBoxHeightW As Single = docProgram.PageSetup.PageWidth / 28.8 / 4      'テキストボックスの高さ
         Dim intBoxHeight As Integer = 25                    'テキストボックスの高さ
         Dim intBoxWidth As Integer = 200                  'テキストボックスの幅
         Dim sngBoxHeight As Single = intBoxHeight
-        Dim sngBoxWidth As Single = intBoxWidth
         Dim inlineImg As Word.InlineShape = Nothing         'Inline図形
         Dim inlineWork As Word.InlineShape = Nothing         'Inline図形作業用
         Dim varMissing As Object = Nothing
         Dim intIndex As Integer = 1                         '配列番号
         Dim intSame As Integer = 0                          '同一項目有り
         Dim minf(7) As minfHeaderFooter                     '配置情報
-        Dim intSeekView As Integer = 0                      '切替用 wdSeekCurrentPageHeader Or wdSeekCurrentPageFooter
         Dim intAlignNo As Integer = 5                      'フッターの位置調整
         Dim bolFind As Boolean = False                      '探す
         '*********************************************
@@ -1650,7 +1636,6 @@ EndSubReadHis:
                         bolHeader = True
                         sgnPresetX = infInp.sgnLeft * 28.8
                         sgnPresetY = sgnHeaderDistance
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageHeader
                     Case 1                              'ヘッダー中央
                         strMoji = GetSelectString(infInp.strTopC, intSame)
                         strShapeName = "shape.HeaderCenter"
@@ -1658,7 +1643,6 @@ EndSubReadHis:
                         bolHeader = True
                         sgnPresetX = sgnPageWidth / 2 - sngBoxHeight / 2
                         sgnPresetY = sgnHeaderDistance
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageHeader
                     Case 2                              'ヘッダー右
                         strMoji = GetSelectString(infInp.strTopR, intSame)
                         strShapeName = "shape.HeaderRight"
@@ -1666,7 +1650,6 @@ EndSubReadHis:
                         bolHeader = True
                         sgnPresetX = sgnPageWidth - sngBoxHeight - infInp.sgnRight * 28.8
                         sgnPresetY = sgnHeaderDistance
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageHeader
                     Case 3                              'フッター左
                         strMoji = GetSelectString(infInp.strLowL, intSame)
                         strShapeName = "shape.FooterLeft"
@@ -1674,7 +1657,6 @@ EndSubReadHis:
                         bolHeader = False
                         sgnPresetX = infInp.sgnLeft * 28.8
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngTextBoxHeightW + intAlignNo
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageFooter
                     Case 4                              'フッター中央
                         strMoji = GetSelectString(infInp.strLowC, intSame)
                         strShapeName = "shape.FooterCenter"
@@ -1682,7 +1664,6 @@ EndSubReadHis:
                         bolHeader = False
                         sgnPresetX = sgnPageWidth / 2 - sngBoxHeight / 2
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngTextBoxHeightW + intAlignNo
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageFooter
                     Case 5                              'フッター右
                         strMoji = GetSelectString(infInp.strLowR, intSame)
                         strShapeName = "shape.FooterRight"
@@ -1690,7 +1671,6 @@ EndSubReadHis:
                         bolHeader = False
                         sgnPresetX = sgnPageWidth - sngBoxHeight - infInp.sgnRight * 28.8
                         sgnPresetY = sgnPageHeight - sgnFooterDistance - sngTextBoxHeightW + intAlignNo
-                        intSeekView = Word.WdSeekView.wdSeekCurrentPageFooter
                 End Select
                 If intSame = -1 Then                   '項目が同一でない時
                     intIndex = intIndex + 1
